@@ -136,8 +136,7 @@ Friend Class Form1
             End If
         Loop
 
-        ' A final record made of a single line is not processed, because num_lines is still 1.
-        If num_lines > 1 Then
+        If num_lines > 0 Then
             process_parcel(current_line, parcels_message, current_project)
         End If
         FileClose(text_file)
@@ -202,15 +201,14 @@ Friend Class Form1
 
         parcel_number = Mid(parcel_description, st, en - st)
 
-        ' The parcel is added to the confirmation message before the length check, but an
-        ' over-long parcel is never stored. The limit of 16 matches the @parcel column size in
-        ' upload.
-        parcels_message = parcels_message & parcel_number & ", "
-
+        ' An over-long parcel is neither listed in the confirmation message nor stored. The limit
+        ' of 16 matches the @parcel column size in upload.
         If Len(parcel_number) > 16 Then
             MsgBox("Error - Parcel number too long: " & project_number & " " & parcel_number)
             Exit Sub
         End If
+
+        parcels_message = parcels_message & parcel_number & ", "
 
         num_parcels = num_parcels + 1
         project_array(num_parcels) = project_number
