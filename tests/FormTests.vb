@@ -33,8 +33,7 @@ Public Class FormTests
         Return shown
     End Function
 
-    ' Runs one statement against FENTEVEL.cogo_parcels; a query gives its rows as
-    ' project|parcel|userid|date|description, ordered.
+    ' Runs one statement on the stand-in database and returns the first column of its rows.
     Private Shared Function Sql(statement As String) As List(Of String)
         Dim rows As New List(Of String)
         Using db As New OdbcConnection("dsn=cogo_dsn;uid=" & Environment.UserName & ";pwd=cogo")
@@ -48,6 +47,7 @@ Public Class FormTests
         Return rows
     End Function
 
+    ' The rows of FENTEVEL.cogo_parcels as project|parcel|userid|date|description, ordered.
     Private Shared Function Rows() As List(Of String)
         Return Sql("select trim(project_number) || '|' || trim(parcel_number) || '|' || trim(last_update_userid) || '|' || last_update_date || '|' || parcel_description from fentevel.cogo_parcels order by 1")
     End Function
@@ -77,6 +77,7 @@ Public Class FormTests
         End Using
         Application.DoEvents()
 
+        ' Closing the form above saved its own settings, so the lower-case ones are written again.
         IO.File.WriteAllLines(IniFile, settings)
         Dim path = ParcelFile()
         Dim program = Execute("mono", """" & IO.Path.Combine(ExeDir, "Project1.exe") & """ """ & path & """")
@@ -151,8 +152,9 @@ Public Class FormTests
 
             IO.File.WriteAllLines(path, {" parcel 2", " Changed land of State Project No. 987-65-4321, Parcel 2"})
             Click(form.Command_Run)
-            Assert.Equal(2, Rows().Count)
-            Assert.EndsWith("|parcel 2 " & vbCr & "Changed land of State Project No. 987-65-4321, Parcel 2 " & vbCr, Rows().Last())
+            Dim stored = Rows()
+            Assert.Equal(2, stored.Count)
+            Assert.EndsWith("|parcel 2 " & vbCr & "Changed land of State Project No. 987-65-4321, Parcel 2 " & vbCr, stored.Last())
         End Using
     End Sub
 
@@ -194,8 +196,9 @@ Public Class FormTests
                             vbCrLf & "Project 333-33-3333, Parcels 3, " & vbCrLf & "Project 444-44-4444, Parcels 4, " &
                             vbCrLf & "Project 555-55-5555, Parcels 5, " & vbCrLf, shown(1))
         End Using
+        Dim stored = Rows()
         Assert.Equal({"111-11-1111|1", "222-22-2222|2", "333-33-3333|3", "444-44-4444|4", "555-55-5555|5"},
-                     Rows().Select(Function(row) String.Join("|", row.Split("|"c).Take(2))))
-        Assert.EndsWith("|From a point of State Project No. 111-11-1111, Parcel 1 north thence east ", Rows().First())
+                     stored.Select(Function(row) String.Join("|", row.Split("|"c).Take(2))))
+        Assert.EndsWith("|From a point of State Project No. 111-11-1111, Parcel 1 north thence east ", stored.First())
     End Sub
 End Class
