@@ -104,6 +104,7 @@ Friend Class Form1
             FileOpen(text_file, infilename, OpenMode.Input, OpenAccess.Read, OpenShare.Default)
         Catch
             MsgBox("error in opening " & infilename)
+            Exit Sub
         End Try
 
         ' The sentinel stays below 1 only when neither format marker is ever found, so the final
