@@ -292,6 +292,8 @@ Friend Class Form1
             Catch ex As Exception   'trying to delete from cogo_parcels table
                 'There was an error with the deletion of the cogo_parcels entry for this transaction
                 MsgBox("error on delete: " & ex.Message)  'Notify the user of error by displaying error
+                cmd_cd.Dispose()
+                odbcconnect.Close()
                 Exit Sub    'End the subroutine
             End Try
 
@@ -324,6 +326,8 @@ Friend Class Form1
             Catch ex As Exception   'when trying to update cogo_parcels table record
                 'There was an error with the updating of the cogo_parcels entry for this transaction
                 MsgBox("error on update: " & ex.Message)  'Notify the user of error by displaying error
+                cmd_cd.Dispose()
+                odbcconnect.Close()
                 Exit Sub    'End the subroutine
             End Try
 
