@@ -212,7 +212,7 @@ Friend Class Form1
         parcels_message = parcels_message & parcel_number & ", "
 
         num_parcels = num_parcels + 1
-        If num_parcels > UBound(project_array) Then ReDim Preserve project_array(num_parcels), parcel_array(num_parcels), description_array(num_parcels)
+        If num_parcels > UBound(project_array) Then ReDim Preserve project_array(num_parcels * 2), parcel_array(num_parcels * 2), description_array(num_parcels * 2)
         project_array(num_parcels) = project_number
         parcel_array(num_parcels) = parcel_number
         description_array(num_parcels) = parcel_description
