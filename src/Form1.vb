@@ -222,7 +222,7 @@ Friend Class Form1
 
     Function valid_project_number(ByRef project_number As String) As Boolean
         Dim test_value As Boolean
-        Dim trimmed_project_number As String
+        Dim dashless_project_number As String
 
         test_value = True
         ' The accepted form is 3 digits, dash, 2 digits, dash, 4 digits, for example
@@ -230,8 +230,8 @@ Friend Class Form1
         If Len(project_number) <> 11 Then test_value = False
         If Mid(project_number, 4, 1) <> "-" Then test_value = False
         If Mid(project_number, 7, 1) <> "-" Then test_value = False
-        trimmed_project_number = Replace(project_number, "-", "0")
-        If Not IsNumeric(trimmed_project_number) Then test_value = False
+        dashless_project_number = Replace(project_number, "-", "0")
+        If Not IsNumeric(dashless_project_number) Then test_value = False
 
         valid_project_number = test_value
 
@@ -248,8 +248,8 @@ Friend Class Form1
 
 
         '***************************************STEP001 (Try connect to Real-Estate oracle DB)
-        Dim sservercoge As String
-        Dim ODBCConnect As OdbcConnection
+        Dim sql_statement As String
+        Dim odbcconnect As OdbcConnection
 
         Try
             odbcconnect = New OdbcConnection("dsn=" & odbc_data_source & ";uid=" & userid & ";pwd=" & Password)    'create the object
@@ -277,9 +277,9 @@ Friend Class Form1
 
                 'both the parcel number and project number fields will be the search critera
                 'for both the insert and update sql statements
-                sservercoge = "delete from " & a_table_name & " where project_number = ?   and parcel_number = ?"
+                sql_statement = "delete from " & a_table_name & " where project_number = ?   and parcel_number = ?"
 
-                cmd_cd = New OdbcCommand(sservercoge, odbcconnect)
+                cmd_cd = New OdbcCommand(sql_statement, odbcconnect)
 
                 para_cd = cmd_cd.Parameters.Add(New OdbcParameter("@project", OdbcType.Char, 11))
                 para_cd.Value = project_array(I)
@@ -300,9 +300,9 @@ Friend Class Form1
             'Then update the cogo_parcels table setting the values to the User Id, Date/Time, and
             'parcel description
             Try
-                sservercoge = "insert into " & a_table_name & " (project_number, parcel_number, last_update_userid, last_update_date, parcel_description) values (?, ?, ?, ?, ?)"
+                sql_statement = "insert into " & a_table_name & " (project_number, parcel_number, last_update_userid, last_update_date, parcel_description) values (?, ?, ?, ?, ?)"
 
-                cmd_cd = New OdbcCommand(sservercoge, odbcconnect)
+                cmd_cd = New OdbcCommand(sql_statement, odbcconnect)
 
                 para_cd = cmd_cd.Parameters.Add(New OdbcParameter("@project", OdbcType.Char, 11))
                 para_cd.Value = project_array(I)
@@ -313,7 +313,7 @@ Friend Class Form1
                 para_cd = cmd_cd.Parameters.Add(New OdbcParameter("@userid", OdbcType.Char, 8))
                 para_cd.Value = userid
 
-                para_cd = cmd_cd.Parameters.Add(New OdbcParameter("@userid", OdbcType.Date))
+                para_cd = cmd_cd.Parameters.Add(New OdbcParameter("@date", OdbcType.Date))
                 ' Only the date is stored, with no time of day.
                 para_cd.Value = Today.Date
 
