@@ -22,11 +22,9 @@ Friend Class Form1
 
     Private Sub btnView_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnView.Click
         'the view file code is in the click event
-        Dim result As Integer
-
         infilename = txtParcelFile.Text
         ' The quotes keep a path with spaces as a single argument to notepad.
-        result = Shell("notepad " & Chr(34) & infilename & Chr(34), AppWinStyle.NormalFocus)
+        Shell("notepad " & Chr(34) & infilename & Chr(34), AppWinStyle.NormalFocus)
 
 
     End Sub
@@ -39,7 +37,7 @@ Friend Class Form1
     End Sub
 
     Private Sub Command_Run_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command_Run.Click
-        Dim msg As Short
+        Dim msg As MsgBoxResult
         userid = Text_Userid.Text
         Password = Text_Password.Text
 
@@ -71,10 +69,10 @@ Friend Class Form1
         'here we assume a name of parcel.out or similar
 
         get_the_parcels(infilename)
-        msg = CShort(MsgBox("This program will upload COGO parcel descriptions" & Chr(13) & Chr(10) & "to the Real-Estate parcel database.  The parcels " & Chr(13) & Chr(10) & "to be uploaded are as follows:" & Chr(13) & Chr(10) & parcels_message & Chr(13) & Chr(10) & "If you want to proceed, press the OK button." & Chr(13) & Chr(10) & "if not, press the CANCEL button", MsgBoxStyle.OkCancel, "cogoupload.vbs"))
+        msg = MsgBox("This program will upload COGO parcel descriptions" & Chr(13) & Chr(10) & "to the Real-Estate parcel database.  The parcels " & Chr(13) & Chr(10) & "to be uploaded are as follows:" & Chr(13) & Chr(10) & parcels_message & Chr(13) & Chr(10) & "If you want to proceed, press the OK button." & Chr(13) & Chr(10) & "if not, press the CANCEL button", MsgBoxStyle.OkCancel, "cogoupload.vbs")
 
-        ' 1 is the OK result; Cancel uploads nothing.
-        If msg = 1 Then
+        ' Cancel uploads nothing.
+        If msg = MsgBoxResult.Ok Then
             Me.Cursor = Cursors.WaitCursor
 
             upload(infilename)
@@ -128,7 +126,7 @@ Friend Class Form1
                     current_line = Trim(text_line) & " "
                     num_lines = 1
                 Else
-                    num_lines = (num_lines + 1)
+                    num_lines = num_lines + 1
                     current_line = current_line & Trim(text_line) & " "
                 End If
                 If old_or_new = "new" And num_lines < 5 Then
@@ -247,7 +245,7 @@ Friend Class Form1
         Dim a_table_name As String
 
 
-        '***************************************STEP001 (Try connect to Real-Estate oracle DB)
+        'Try connect to Real-Estate oracle DB
         Dim sql_statement As String
         Dim odbcconnect As OdbcConnection
 
