@@ -24,7 +24,7 @@ Friend Class Form1
         'the view file code is in the click event
         infilename = txtParcelFile.Text
         ' The quotes keep a path with spaces as a single argument to notepad.
-        Shell("notepad " & Chr(34) & infilename & Chr(34), AppWinStyle.NormalFocus)
+        Shell("notepad " & ControlChars.Quote & infilename & ControlChars.Quote, AppWinStyle.NormalFocus)
 
 
     End Sub
@@ -69,7 +69,7 @@ Friend Class Form1
         'here we assume a name of parcel.out or similar
 
         get_the_parcels(infilename)
-        msg = MsgBox("This program will upload COGO parcel descriptions" & Chr(13) & Chr(10) & "to the Real-Estate parcel database.  The parcels " & Chr(13) & Chr(10) & "to be uploaded are as follows:" & Chr(13) & Chr(10) & parcels_message & Chr(13) & Chr(10) & "If you want to proceed, press the OK button." & Chr(13) & Chr(10) & "if not, press the CANCEL button", MsgBoxStyle.OkCancel, "cogoupload.vbs")
+        msg = MsgBox("This program will upload COGO parcel descriptions" & vbCrLf & "to the Real-Estate parcel database.  The parcels " & vbCrLf & "to be uploaded are as follows:" & vbCrLf & parcels_message & vbCrLf & "If you want to proceed, press the OK button." & vbCrLf & "if not, press the CANCEL button", MsgBoxStyle.OkCancel, "cogoupload.vbs")
 
         ' Cancel uploads nothing.
         If msg = MsgBoxResult.Ok Then
@@ -130,7 +130,7 @@ Friend Class Form1
                     current_line = current_line & Trim(text_line) & " "
                 End If
                 If old_or_new = "new" And num_lines < 5 Then
-                    current_line = current_line & Chr(13)
+                    current_line = current_line & vbCr
                 End If
             End If
         Loop
@@ -177,7 +177,7 @@ Friend Class Form1
         ' comes back after another one is listed twice.
         If project_number <> project Then
             project = project_number
-            parcels_message = parcels_message & Chr(13) & Chr(10) & "Project " & project & ", Parcels "  'save message for confirmation
+            parcels_message = parcels_message & vbCrLf & "Project " & project & ", Parcels "  'save message for confirmation
 
         End If
 
@@ -344,7 +344,7 @@ Friend Class Form1
         infilename = Trim(infilename)        'version 3.0
         ' Strips a surrounding pair of quotes, e.g. "C:\jobs\PARCEL.OUT" in quotes becomes
         ' C:\jobs\PARCEL.OUT. A closing quote is assumed to be present.
-        If Strings.Left(infilename, 1) = Chr(34) Then
+        If Strings.Left(infilename, 1) = ControlChars.Quote Then
             infilename = Mid(infilename, 2, Len(infilename) - 2)
         End If
 
@@ -359,8 +359,8 @@ Friend Class Form1
     End Sub
 
     Private Sub Show_Info()
-        Label5.Text = "Data Source=" & odbc_data_source & Chr(13) & Chr(10) & _
-                    "Owner Name=" & table_owner & Chr(13) & Chr(10) & _
+        Label5.Text = "Data Source=" & odbc_data_source & vbCrLf & _
+                    "Owner Name=" & table_owner & vbCrLf & _
                     "table_name=" & table_name
 
     End Sub
